@@ -1,0 +1,57 @@
+Partial Class Main
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents ImageList2 As System.Windows.Forms.ImageList
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents mnuMedia As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuMediaPreview As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuVideo As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuVPreview As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSpeed As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSpeed20 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSpeed15 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSpeed12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSpeed11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSpeed1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSpeed09 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSpeed08 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSpeed07 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSpeed06 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VolumeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuVol100 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuVol90 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuVol80 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuVol70 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuVol60 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuVol50 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuVol30 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuVol10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuVol0 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuBalance As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblStatus As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents btMenu As dormevanControls.dormevanButton
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents btPlay As dormevanControls.dormevanButton
+    Friend WithEvents btPause As dormevanControls.dormevanButton
+    Friend WithEvents btStop As dormevanControls.dormevanButton
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblEndTime As System.Windows.Forms.Label
+    Friend WithEvents lblStarTime As System.Windows.Forms.Label
+    Friend WithEvents btTools As dormevanControls.dormevanButton
+    Friend WithEvents tvSessions As System.Windows.Forms.TreeView
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lvTemas As dormevanControls.dormevanListViewWithControls
+    Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents lblSesion As System.Windows.Forms.Label
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents DormevanFlatFormHeader1 As dormevanControls.dormevanFlatFormHeader
+    Friend WithEvents btFull As dormevanControls.dormevanButton
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+End Class
