@@ -32,26 +32,25 @@ Partial Class Main
     Friend WithEvents lblStatus As System.Windows.Forms.Label
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents Panel5 As System.Windows.Forms.Panel
-    Friend WithEvents btMenu As dormevanControls.dormevanButton
+    Friend WithEvents btMenu As tsaControls.tsaButton
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
     Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents btPlay As dormevanControls.dormevanButton
-    Friend WithEvents btPause As dormevanControls.dormevanButton
-    Friend WithEvents btStop As dormevanControls.dormevanButton
+    Friend WithEvents btPlay As tsaControls.tsaButton
+    Friend WithEvents btPause As tsaControls.tsaButton
+    Friend WithEvents btStop As tsaControls.tsaButton
     Friend WithEvents Panel4 As System.Windows.Forms.Panel
     Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents lblEndTime As System.Windows.Forms.Label
     Friend WithEvents lblStarTime As System.Windows.Forms.Label
-    Friend WithEvents btTools As dormevanControls.dormevanButton
+    Friend WithEvents btTools As tsaControls.tsaButton
     Friend WithEvents tvSessions As System.Windows.Forms.TreeView
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents lvTemas As dormevanControls.dormevanListViewWithControls
+    Friend WithEvents lvTemas As tsaControls.tsaListViewWithControls
     Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
     Friend WithEvents lblSesion As System.Windows.Forms.Label
     Friend WithEvents Panel6 As System.Windows.Forms.Panel
-    Friend WithEvents DormevanFlatFormHeader1 As dormevanControls.dormevanFlatFormHeader
-    Friend WithEvents btFull As dormevanControls.dormevanButton
+    Friend WithEvents btFull As tsaControls.tsaButton
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
 End Class

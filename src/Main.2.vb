@@ -396,10 +396,11 @@ Partial Public Class Main
                         lblLoop.Visible = False
                     End If
 
-                    ' Muted items never call startUnmute, so the current mute state is left as it
-                    ' is.
+                    ' Muted items play muted; the others are un-muted.
                     If Not GetMuteSound(xmlMedia) Then
                         startUnmute()
+                    Else
+                        myPlayer.Audio.Mute = True
                     End If
                     sMode = "18"
                     myPlayer.Repeat = bLoop

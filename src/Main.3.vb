@@ -512,9 +512,13 @@ Partial Public Class Main
         End If
     End Sub
 
+    Private Sub startUnmute()
+        myPlayer.Audio.Mute = False
+    End Sub
+
     Private Sub MuteUnmute()
-        ' The toggle reads Volume, not Mute.
-        If myPlayer.Audio.Volume > 0 Then
+        ' The toggle reads the mute state.
+        If Not myPlayer.Audio.Mute Then
             myPlayer.Audio.Mute = True
             SetStatus("Se silencia el video")
         Else
@@ -700,9 +704,10 @@ Partial Public Class Main
 
     Private Sub SetKeyDown(CtrlControl As Control)
         Try
-            ' Attaches to every nested control. Running it twice on the same tree adds the handler
-            ' twice, so each key acts twice.
+            ' Attaches to every nested control. The handler is removed first, so running it again
+            ' on the same tree still leaves one handler and each key acts once.
             For Each Ctrl As Control In CtrlControl.Controls
+                RemoveHandler Ctrl.KeyPress, AddressOf LocalKeyPressEventArgs
                 AddHandler Ctrl.KeyPress, AddressOf LocalKeyPressEventArgs
                 SetKeyDown(Ctrl)
             Next

@@ -39,7 +39,7 @@ Partial Public Class Main
     Private Sub btMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btMenu.Click
         Try
             mnuOpciones.Show(Cursor.Position)
-            DormevanFlatFormHeader1.Select()
+            TsaFlatFormHeader1.Select()
         Catch ex As Exception
 
         End Try
@@ -169,7 +169,7 @@ EndLoad:
     Private Sub AbrirOpcionesNuevo()
         Try
             Dim theObj As New Maintenance()
-            theObj.Parent = Me
+            theObj.Owner = Me
             theObj.Show()
             theObj.NuevoPrograma()
             theObj.TopMost = True
@@ -246,11 +246,11 @@ EndLoad:
         End Try
     End Sub
 
-    Private Sub DormevanFlatFormHeader1_Load(sender As Object, e As EventArgs) Handles DormevanFlatFormHeader1.Load
+    Private Sub TsaFlatFormHeader1_Load(sender As Object, e As EventArgs) Handles TsaFlatFormHeader1.Load
 
     End Sub
 
-    Private Sub DormevanFlatFormHeader1_LostFocus(sender As Object, e As EventArgs) Handles DormevanFlatFormHeader1.LostFocus
+    Private Sub TsaFlatFormHeader1_LostFocus(sender As Object, e As EventArgs) Handles TsaFlatFormHeader1.LostFocus
 
     End Sub
 

@@ -40,10 +40,6 @@ Partial Public Class Main
     Friend WithEvents mnuNuevo As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
 
-    Dim LastWindowState As FormWindowState
-
-    Dim bFull As Boolean
-
     Dim oOriginalSize As Size
 
     Dim sActualVideo As String

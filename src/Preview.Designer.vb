@@ -25,13 +25,13 @@ Partial Class Preview
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Preview))
         Me.paVideo = New System.Windows.Forms.Panel()
         Me.Panel1 = New System.Windows.Forms.Panel()
-        Me.tsVolume = New lorveTo.dormevanSlider()
-        Me.tsVideo = New lorveTo.dormevanSlider()
+        Me.tsVolume = New lorveTo.tsaSlider()
+        Me.tsVideo = New lorveTo.tsaSlider()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.lblCurrentTime = New System.Windows.Forms.Label()
         Me.lnkPlay = New System.Windows.Forms.LinkLabel()
-        Me.DormevanPicResizer1 = New dormevanControls.dormevanPicResizer()
-        Me.DormevanFlatFormHeader1 = New dormevanControls.dormevanFlatFormHeader()
+        Me.DormevanPicResizer1 = New tsaControls.tsaPicResizer()
+        Me.DormevanFlatFormHeader1 = New tsaControls.tsaFlatFormHeader()
         Me.picImage = New System.Windows.Forms.PictureBox()
         Me.Panel1.SuspendLayout()
         CType(Me.tsVolume, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -201,12 +201,12 @@ Partial Class Preview
     End Sub
     Public WithEvents paVideo As System.Windows.Forms.Panel
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents DormevanFlatFormHeader1 As dormevanControls.dormevanFlatFormHeader
-    Friend WithEvents DormevanPicResizer1 As dormevanControls.dormevanPicResizer
+    Friend WithEvents DormevanFlatFormHeader1 As tsaControls.tsaFlatFormHeader
+    Friend WithEvents DormevanPicResizer1 As tsaControls.tsaPicResizer
     Friend WithEvents lnkPlay As System.Windows.Forms.LinkLabel
     Friend WithEvents lblCurrentTime As System.Windows.Forms.Label
     Friend WithEvents picImage As System.Windows.Forms.PictureBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents tsVideo As lorveTo.dormevanSlider
-    Friend WithEvents tsVolume As lorveTo.dormevanSlider
+    Friend WithEvents tsVideo As lorveTo.tsaSlider
+    Friend WithEvents tsVolume As lorveTo.tsaSlider
 End Class

@@ -5,7 +5,7 @@ Partial Class Seleccion
     'Requerido por el Diseñador de Windows Forms
     Private components As System.ComponentModel.Container = Nothing
 
-    Public WithEvents InfoPanel1 As dormevanControls.dormevanInfoPanel
+    Public WithEvents InfoPanel1 As tsaControls.tsaInfoPanel
     Friend WithEvents ListBox1 As System.Windows.Forms.ListBox
     Friend WithEvents lblPregunta As System.Windows.Forms.Label
     'NOTE: The following procedure is required by the Windows Form Designer
@@ -15,7 +15,7 @@ Partial Class Seleccion
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Seleccion))
         Me.lblPregunta = New System.Windows.Forms.Label
-        Me.InfoPanel1 = New dormevanControls.dormevanInfoPanel
+        Me.InfoPanel1 = New tsaControls.tsaInfoPanel
         Me.ListBox1 = New System.Windows.Forms.ListBox
         Me.SuspendLayout()
         '

@@ -24,7 +24,7 @@ Partial Class Test
     Private Sub InitializeComponent()
         Me.txtInicio = New System.Windows.Forms.MaskedTextBox()
         Me.lblInicio = New System.Windows.Forms.Label()
-        Me.btAplicar = New dormevanControls.dormevanButton()
+        Me.btAplicar = New tsaControls.tsaButton()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.txtFormat = New System.Windows.Forms.TextBox()
         Me.SuspendLayout()
@@ -114,7 +114,7 @@ Partial Class Test
     End Sub
     Friend WithEvents txtInicio As MaskedTextBox
     Friend WithEvents lblInicio As Label
-    Friend WithEvents btAplicar As dormevanControls.dormevanButton
+    Friend WithEvents btAplicar As tsaControls.tsaButton
     Friend WithEvents Label1 As Label
     Friend WithEvents txtFormat As TextBox
 End Class

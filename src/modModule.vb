@@ -249,12 +249,12 @@ Module modModule
             ' Any colon counts as an absolute path. Otherwise the base is the folder of
             ' Conf_Program when that holds a colon, else the startup folder.
             If sPath Like "*:*" Then
-                Return sPath.Replace("/", "\")
+                Return sPath.Replace(Path.AltDirectorySeparatorChar, Path.DirectorySeparatorChar)
             Else
                 If InStr(Conf_Program, ":") > 0 Then
-                    Return Path.Combine(Path.GetDirectoryName(Conf_Program), sPath).Replace("/", "\")
+                    Return Path.Combine(Path.GetDirectoryName(Conf_Program), sPath).Replace(Path.AltDirectorySeparatorChar, Path.DirectorySeparatorChar)
                 Else
-                    Return Path.Combine(Application.StartupPath, sPath).Replace("/", "\")
+                    Return Path.Combine(Application.StartupPath, sPath).Replace(Path.AltDirectorySeparatorChar, Path.DirectorySeparatorChar)
                 End If
 
             End If
@@ -276,7 +276,7 @@ Module modModule
             ' removed, then one leading backslash. For example, base C:\App and C:\App\v\a.mp4
             ' give v\a.mp4. Paths outside the base come back unchanged.
             sPath = sPath.Replace(xPath, "")
-            If Mid(sPath, 1, 1) = "\" Then sPath = Mid(sPath, 2, sPath.Length)
+            If Mid(sPath, 1, 1) = Path.DirectorySeparatorChar Then sPath = Mid(sPath, 2, sPath.Length)
 
             Return sPath
         Catch ex As Exception
