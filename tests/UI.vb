@@ -1,5 +1,7 @@
 Imports System.Threading
 
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Runs the tests' Windows Forms work on one thread with its own message loop, lets it work for a
 ''' while, answers modal windows, and sets up the program's settings and files.
@@ -11,7 +13,7 @@ Public Module UI
 
     Public ReadOnly Property Dir As String
         Get
-            Return Application.StartupPath
+            Return AppDomain.CurrentDomain.BaseDirectory
         End Get
     End Property
 
@@ -19,8 +21,12 @@ Public Module UI
         Return IO.Path.Combine(Dir, "data", name)
     End Function
 
+    Private Declare Function dlopen Lib "libdl.so.2" (file As String, mode As Integer) As IntPtr
+
     Public Sub Run(action As Action)
         If host Is Nothing Then
+            ' Mono looks for the user32 stand-in beside the test host; loaded here first, it is found by name.
+            dlopen(IO.Path.Combine(Dir, "libuser32.so"), 2 Or &H100)
             Dim t As New Thread(Sub()
                                     host = New Form
                                     Dim handle As IntPtr = host.Handle
@@ -84,8 +90,18 @@ Public Module UI
         Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Controls(c)))
     End Function
 
-    ''' <summary>Writes Config.xml beside the exe with Program and the given keys, and loads it.</summary>
+    ''' <summary>
+    ''' Writes the settings (Program: a copy of the data file whose RUTA point at the test data, or
+    ''' "") and the given keys into Config.xml, and loads them. The test host is the exe here, so the
+    ''' settings are pointed at the tests' folder.
+    ''' </summary>
     Public Sub Configure(program As String, ParamArray keys() As String)
+        If program <> "" Then
+            Dim text As String = IO.File.ReadAllText(DataFile(program)).Replace("RUTA=""data/", "RUTA=""" & DataFile(""))
+            program = IO.Path.Combine(Dir, program)
+            IO.File.WriteAllText(program, text)
+        End If
+        sConfigPath = IO.Path.Combine(Dir, "Config.xml")
         Dim doc As New Xml.XmlDocument
         doc.Load(IO.Path.Combine(Dir, "..", "..", "..", "..", "src", "Config.xml"))
         doc.DocumentElement.SelectSingleNode("*[@key='Program']").Attributes("value").Value = program

@@ -29,7 +29,7 @@ Namespace tsaControls
         Private ReadOnly btMaximize As HeaderButton
         Private ReadOnly btMinimize As HeaderButton
         Private ReadOnly btInfo As HeaderButton
-        Private ReadOnly tips As New ToolTip()
+        Private ReadOnly tips As New ToolTip() With {.ShowAlways = True}
 
         Private dragging As Boolean
         Private dragStartCursor As Point

@@ -81,7 +81,7 @@ Namespace tsaControls
         ''' <summary>A click on a column header sorts by that column (a second click reverses).</summary>
         Public Property SortInColumnClick As Boolean
 
-        ''' <summary>Back colour that the item should have now; Color.Empty leaves the list's own.</summary>
+        ''' <summary>Back colour that the item should have now (the list's own when no rule applies).</summary>
         Protected Overridable Function RowColor(item As ListViewItem) As Color
             If _colorSelected AndAlso item.Selected Then Return _selectedColor
             If _alterRowColors AndAlso item.Index Mod 2 = 1 Then Return _alterRowColor

@@ -56,19 +56,26 @@ Namespace tsaControls
             Dim track As New RectangleF(0, top, w, h)
             Dim g As Graphics = e.Graphics
             g.SmoothingMode = SmoothingMode.AntiAlias
+            ' A disabled switch is drawn faded.
+            Dim a As Integer = If(Enabled, 255, 110)
             Using path As GraphicsPath = RoundRect(track, h / 2.0!)
-                Using br As New SolidBrush(If(_active, Color.FromArgb(76, 175, 80), Color.FromArgb(120, 120, 120)))
+                Using br As New SolidBrush(Color.FromArgb(a, If(_active, Color.FromArgb(76, 175, 80), Color.FromArgb(120, 120, 120))))
                     g.FillPath(br, path)
                 End Using
-                Using p As New Pen(If(_active, Color.FromArgb(56, 142, 60), Color.FromArgb(90, 90, 90)))
+                Using p As New Pen(Color.FromArgb(a, If(_active, Color.FromArgb(56, 142, 60), Color.FromArgb(90, 90, 90))))
                     g.DrawPath(p, path)
                 End Using
             End Using
             Dim d As Single = h - 4
             Dim kx As Single = If(_active, w - 2 - d, 2)
-            Using br As New SolidBrush(If(_active, Color.White, Color.Gainsboro))
+            Using br As New SolidBrush(Color.FromArgb(a, If(_active, Color.White, Color.Gainsboro)))
                 g.FillEllipse(br, kx, top + 2, d, d)
             End Using
+        End Sub
+
+        Protected Overrides Sub OnEnabledChanged(e As EventArgs)
+            MyBase.OnEnabledChanged(e)
+            Invalidate()
         End Sub
 
         Private Shared Function RoundRect(r As RectangleF, radius As Single) As GraphicsPath
