@@ -2,10 +2,12 @@ Imports System.Reflection
 
 Public Class StartTests
 
+    ''' <summary>The start's own main form, as the application framework creates it.</summary>
     Private Shared Function Start() As Form
         Dim app As New lorveTo.My.MyApplication
-        GetType(Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase).GetMethod("OnCreateMainForm", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(app, Nothing)
-        Return CType(GetType(Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase).GetProperty("MainForm", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(app), Form)
+        Dim base As Type = GetType(Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase)
+        base.GetMethod("OnCreateMainForm", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(app, Nothing)
+        Return CType(base.GetProperty("MainForm", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(app), Form)
     End Function
 
     <Fact>
@@ -20,6 +22,64 @@ Public Class StartTests
                    Assert.Equal({"Viernes"}, oMain.tvSessions.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
                    Assert.Equal({"Mañana", "Tarde"}, oMain.tvSessions.Nodes(0).Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
                    oMain.Dispose()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WithoutProgramTheChoiceComesUpAndCLeavesTheTreeEmpty()
+        UI.Run(Sub()
+                   Configure("")
+                   Dim pregunta As String = Nothing
+                   UI.Answer(Function(f) TypeOf f Is lorveTo.Seleccion,
+                             Sub(f)
+                                 Dim oSeleccion As lorveTo.Seleccion = CType(f, lorveTo.Seleccion)
+                                 pregunta = oSeleccion.Pregunta
+                                 oSeleccion.ListBox1.SelectedIndex = 2
+                                 oSeleccion.ListBox1.GetType().GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oSeleccion.ListBox1, {EventArgs.Empty})
+                             End Sub)
+                   Dim oMain As lorveTo.Main = CType(Start(), lorveTo.Main)
+                   oMain.Show()
+                   UI.Pump(300)
+                   Assert.StartsWith("Actualmente no se tiene un programa cargado", pregunta)
+                   Assert.Equal(0, oMain.tvSessions.Nodes.Count)
+                   oMain.Dispose()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WithoutConfigTheDefaultsHold()
+        UI.Run(Sub()
+                   ' A fresh start: the module's fields back at their first values, and no Config.xml.
+                   GetType(lorveTo.Main).Assembly.GetType("lorveTo.modModule").TypeInitializer.Invoke(Nothing, Nothing)
+                   sConfigPath = IO.Path.Combine(UI.Dir, "no-existe", "Config.xml")
+                   UI.AnswerMessage("OK", "Aceptar")
+                   LoadConfig()
+                   UI.Pump(300)
+                   Assert.StartsWith("No se ha podido localizar el archivo de configuración", UI.LastMessage)
+                   Assert.Equal(27, Conf_DurationAttribute)
+                   Assert.True(Conf_Video_Track AndAlso Conf_Video_Menu AndAlso Conf_Video_Keys)
+                   Assert.False(Conf_SimpleUI OrElse Conf_Maximize OrElse Conf_Fullscreen OrElse Conf_AutLoad OrElse Conf_IconThemes)
+                   Assert.Equal("hh\:mm\:ss", Conf_TimeFormat)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheTestScreenChecksTimesAgainstTheFormat()
+        UI.Run(Sub()
+                   Configure("")
+                   Dim oTest As New lorveTo.Test
+                   oTest.Show()
+                   Dim results As New List(Of String)
+                   For Each time As String In {"01:02:03", "99:99:99"}
+                       oTest.txtInicio.Text = time
+                       UI.AnswerMessage("OK", "Aceptar")
+                       oTest.btAplicar.PerformClick()
+                       UI.Pump(300)
+                       results.Add(UI.LastMessage)
+                   Next
+                   Assert.Equal("GetTime OK", results(0))
+                   Assert.StartsWith("GetTime error: ", results(1))
+                   oTest.Dispose()
                End Sub)
     End Sub
 

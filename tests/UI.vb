@@ -76,10 +76,13 @@ Public Module UI
         timer.Start()
     End Sub
 
-    ''' <summary>Answers the next message box by clicking its button whose text is one of texts.</summary>
+    ''' <summary>Answers the next message box by clicking its button whose text is one of texts; its text is kept in LastMessage.</summary>
+    Public LastMessage As String
+
     Public Sub AnswerMessage(ParamArray texts() As String)
         Answer(Function(f) f.GetType().Name = "MessageBoxForm",
                Sub(f)
+                   LastMessage = CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f))
                    For Each b As Button In Controls(f).OfType(Of Button)()
                        If texts.Contains(b.Text.Replace("&", "")) Then b.PerformClick() : Exit Sub
                    Next
@@ -97,7 +100,7 @@ Public Module UI
     ''' </summary>
     Public Sub Configure(program As String, ParamArray keys() As String)
         If program <> "" Then
-            Dim text As String = IO.File.ReadAllText(DataFile(program)).Replace("RUTA=""data/", "RUTA=""" & DataFile(""))
+            Dim text As String = IO.File.ReadAllText(DataFile(program)).Replace("RUTA=""data/", "RUTA=""" & DataFile("") & IO.Path.DirectorySeparatorChar)
             program = IO.Path.Combine(Dir, program)
             IO.File.WriteAllText(program, text)
         End If
