@@ -1,32 +1,34 @@
 ''' <summary>
 ''' The panel that FreezePanels brings in front of the session and topic lists while a video plays.
-''' It draws the controls behind it in its place, so the lists stay visible, while it takes their
-''' clicks.
+''' While it lies behind them it keeps a copy of what they show on screen, and once in front it
+''' paints that copy, so the lists stay visible under it while it takes their clicks.
 ''' </summary>
 Public Class tsaTransparentPanel
     Inherits Panel
 
-    Protected Overrides ReadOnly Property CreateParams As CreateParams
-        Get
-            Dim cp As CreateParams = MyBase.CreateParams
-            ' WS_EX_TRANSPARENT: the siblings below are painted first.
-            cp.ExStyle = cp.ExStyle Or &H20
-            Return cp
-        End Get
-    End Property
+    Private WithEvents tmCopia As New Timer With {.Interval = 500, .Enabled = True}
+    Private oCopia As Bitmap
+
+    Private Sub tmCopia_Tick(sender As Object, e As EventArgs) Handles tmCopia.Tick
+        Try
+            If Parent Is Nothing OrElse Parent.Controls.GetChildIndex(Me) = 0 OrElse Not Parent.Visible OrElse Width = 0 OrElse Height = 0 Then Exit Sub
+            Dim bmp As New Bitmap(Width, Height)
+            Using g As Graphics = Graphics.FromImage(bmp)
+                g.CopyFromScreen(PointToScreen(Point.Empty), Point.Empty, Size)
+            End Using
+            If oCopia IsNot Nothing Then oCopia.Dispose()
+            oCopia = bmp
+        Catch ex As Exception
+        End Try
+    End Sub
 
     Protected Overrides Sub OnPaintBackground(e As PaintEventArgs)
-        If Parent Is Nothing Then Exit Sub
-        ' Controls later in the parent's collection lie behind this one: the farthest is drawn first.
-        For i As Integer = Parent.Controls.Count - 1 To Parent.Controls.GetChildIndex(Me) + 1 Step -1
-            Dim ctrl As Control = Parent.Controls(i)
-            If ctrl.Visible AndAlso ctrl.Width > 0 AndAlso ctrl.Height > 0 AndAlso ctrl.Bounds.IntersectsWith(Bounds) Then
-                Using bmp As New Bitmap(ctrl.Width, ctrl.Height)
-                    ctrl.DrawToBitmap(bmp, New Rectangle(Point.Empty, ctrl.Size))
-                    e.Graphics.DrawImage(bmp, ctrl.Left - Left, ctrl.Top - Top)
-                End Using
-            End If
-        Next
+        If oCopia Is Nothing Then MyBase.OnPaintBackground(e) Else e.Graphics.DrawImage(oCopia, 0, 0)
+    End Sub
+
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        If disposing Then tmCopia.Dispose()
+        MyBase.Dispose(disposing)
     End Sub
 
 End Class
