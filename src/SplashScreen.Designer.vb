@@ -39,13 +39,13 @@ Partial Class SplashScreen
         Me.Label1.ForeColor = System.Drawing.Color.White
         Me.Label1.Location = New System.Drawing.Point(55, 125)
         Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(345, 20)
+        Me.Label1.Size = New System.Drawing.Size(400, 20)
         Me.Label1.Text = "Interfaz simple (oculta abrir, nuevo, opciones y mantenimiento)"
         '
         'SplashScreen
         '
         Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
-        Me.ClientSize = New System.Drawing.Size(420, 170)
+        Me.ClientSize = New System.Drawing.Size(470, 170)
         Me.Controls.Add(Me.lblTitulo)
         Me.Controls.Add(Me.lblVersion)
         Me.Controls.Add(Me.toSimpleUI)
@@ -55,6 +55,7 @@ Partial Class SplashScreen
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "lorveTo"
+        Me.TopMost = True
         Me.ResumeLayout(False)
 
     End Sub

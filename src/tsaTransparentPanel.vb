@@ -12,6 +12,8 @@ Public Class tsaTransparentPanel
     Private Sub tmCopia_Tick(sender As Object, e As EventArgs) Handles tmCopia.Tick
         Try
             If Parent Is Nothing OrElse Parent.Controls.GetChildIndex(Me) = 0 OrElse Not Parent.Visible OrElse Width = 0 OrElse Height = 0 Then Exit Sub
+            ' Only a panel wholly on the screen can be copied from it.
+            If Not SystemInformation.VirtualScreen.Contains(RectangleToScreen(ClientRectangle)) Then Exit Sub
             Dim bmp As New Bitmap(Width, Height)
             Using g As Graphics = Graphics.FromImage(bmp)
                 g.CopyFromScreen(PointToScreen(Point.Empty), Point.Empty, Size)
