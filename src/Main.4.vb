@@ -226,7 +226,7 @@ EndLoad:
             For itemCount = 0 To e.Data.GetFormats.Length - 1
                 ' Only the type name of a ListView selection is accepted. Any other data keeps the
                 ' effect at None, so no drop happens.
-                If e.Data.GetFormats(itemCount).Equals("System.Windows.Forms.ListView+SelectedListViewItemCollection") Then
+                If e.Data.GetFormats()(itemCount).Equals("System.Windows.Forms.ListView+SelectedListViewItemCollection") Then
                     e.Effect = DragDropEffects.Move
                 End If
             Next itemCount

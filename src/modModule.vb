@@ -275,8 +275,10 @@ Module modModule
             ' Uses the same base as GetFullPath. Every case-sensitive occurrence of the base is
             ' removed, then one leading backslash. For example, base C:\App and C:\App\v\a.mp4
             ' give v\a.mp4. Paths outside the base come back unchanged.
-            sPath = sPath.Replace(xPath, "")
-            If Mid(sPath, 1, 1) = Path.DirectorySeparatorChar Then sPath = Mid(sPath, 2, sPath.Length)
+            If sPath.Contains(xPath) Then
+                sPath = sPath.Replace(xPath, "")
+                If Mid(sPath, 1, 1) = Path.DirectorySeparatorChar Then sPath = Mid(sPath, 2, sPath.Length)
+            End If
 
             Return sPath
         Catch ex As Exception
