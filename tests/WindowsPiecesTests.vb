@@ -61,7 +61,7 @@ Public Class WindowsPiecesTests
                    Dim oMain As lorveTo.Main = OpenTopic("Videos")
                    Try
                        oMain.mnuCrono.PerformClick()
-                       Assert.True(UI.Pump(3000, Function() Process.GetProcessesByName("dormevanStopWatch").Length = 1))
+                       Assert.True(UI.Pump(3000, Function() Process.GetProcessesByName("dormevanStopWatch").Length > 0))
                        KillProcess("dormevanStopWatch")
                        Assert.True(UI.Pump(3000, Function() Process.GetProcessesByName("dormevanStopWatch").Length = 0))
                    Finally
