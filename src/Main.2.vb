@@ -67,13 +67,14 @@ Partial Public Class Main
             SetKeyDown(Me)
             tvSessions.Select()
             ChangeConfig()
-            ' Missing or non-numeric keys make CInt throw here. The rest of this block is skipped,
-            ' but loading continues with the current size.
+            ' The size comes first, and the outer splitter before the inner one: a split container
+            ' keeps its proportions when it is resized. Missing or non-numeric keys make CInt throw
+            ' here. The rest of this block is skipped, but loading continues with the current size.
             Try
-                SplitContainer2.SplitterDistance = Conf_Split2Distance
-                SplitContainer1.SplitterDistance = Conf_Split1Distance
                 Me.Width = CInt(GetKey("MainWidth"))
                 Me.Height = CInt(GetKey("MainHeight"))
+                SplitContainer1.SplitterDistance = Conf_Split1Distance
+                SplitContainer2.SplitterDistance = Conf_Split2Distance
             Catch ex As Exception
             End Try
             Call OcultarFoco()

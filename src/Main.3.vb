@@ -624,9 +624,9 @@ Partial Public Class Main
                     End If
                 Next
 
-                ' The form is shown again only when it is not already at that screen's top-left
-                ' corner.
-                If oVideo.Location = ExtendedScreen.Bounds.Location Then
+                ' The form is shown again only when it is not already shown at that screen's
+                ' top-left corner (a form never shown is at 0,0, where a second screen can be too).
+                If oVideo.Visible AndAlso oVideo.Location = ExtendedScreen.Bounds.Location Then
                     'YA SE MOSTRÓ EN ALGÚN MONITOR
                 Else
                     ShowExtended()
