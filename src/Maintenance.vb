@@ -1,5 +1,3 @@
-Imports System.IO
-
 ''' <summary>
 ''' Maintenance of the program file: the XML in an editor saved with Guardar, a new program
 ''' (NuevoPrograma) and a program made from a folder's files (CrearProgramaArchivos).
@@ -14,7 +12,7 @@ Public Class Maintenance
         Try
             If sArchivo <> Nothing Then Exit Sub
             sArchivo = GetFullPath(Conf_Program)
-            If File.Exists(sArchivo) Then txtXML.Text = File.ReadAllText(sArchivo)
+            If IO.File.Exists(sArchivo) Then txtXML.Text = IO.File.ReadAllText(sArchivo)
         Catch ex As Exception
             WriteLog("Maintenance_Load", ex)
         End Try
@@ -63,8 +61,8 @@ Public Class Maintenance
             Dim oDialog As New FolderBrowserDialog
             oDialog.Description = "Carpeta con los archivos del programa"
             If oDialog.ShowDialog() <> DialogResult.OK Then Exit Sub
-            Dim oDir As New DirectoryInfo(oDialog.SelectedPath)
-            Dim sPrograma As String = Path.Combine(oDir.FullName, "programa.xml")
+            Dim oDir As New IO.DirectoryInfo(oDialog.SelectedPath)
+            Dim sPrograma As String = IO.Path.Combine(oDir.FullName, "programa.xml")
             ' One session holding one TEMA per file, the way XMLExample builds an index.
             Dim iid As Integer = 0
             Dim xmlDoc As New Xml.XmlDocument()
@@ -75,7 +73,7 @@ Public Class Maintenance
             xmlDIA.SetAttribute("ID", "1")
             xmlDIA.SetAttribute("NOMBRE", oDir.Name)
             xmlDoc.DocumentElement.AppendChild(xmlDIA)
-            For Each oFile As FileInfo In oDir.GetFiles
+            For Each oFile As IO.FileInfo In oDir.GetFiles
                 If oFile.FullName = sPrograma Then Continue For
                 iid += 1
                 Dim xmlTema As Xml.XmlElement = xmlDoc.CreateElement("TEMA")

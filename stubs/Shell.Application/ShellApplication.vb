@@ -4,10 +4,6 @@
 ' (For Each), each item's Name, and folder.GetDetailsOf(item, column).ToString.
 ' Only the shell's length column (27) is filled in, with the media duration read by TagLibSharp.
 
-Imports System.Collections
-Imports System.Collections.Generic
-Imports System.IO
-Imports System.Runtime.InteropServices
 
 Namespace ShellStandIn
 
