@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports System.Runtime.InteropServices
-
 ''' <summary>Options, the window, the second screen, the About screen and the maintenance forms.</summary>
 Public Class FormsTests
     Implements IDisposable
@@ -238,6 +235,8 @@ Public Class FormsTests
     <Fact>
     Public Sub WithoutAProgramChoiceBMakesANewOne()
         Dim target As String = IO.Path.Combine(UI.Dir, "nuevo.xml")
+        ' Mono's file dialog opens on the desktop folder, and stops on a message where it is missing.
+        IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory))
         IO.File.Delete(target)
         UI.Run(Sub()
             UI.Answer(Function(f) TypeOf f Is lorveTo.Seleccion,

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>The jobs of Main (sessions, topics, media, preview, Abrir programa, the log), as a user does them.</summary>
 Public Class MainTests
 

@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports System.Xml
-
 ''' <summary>Loading, playing, controlling and previewing the media (issues 4 and 8).</summary>
 Public Class PlayerTests
 

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 Public Class StartTests
 
     ''' <summary>The start's own main form, as the application framework creates it.</summary>

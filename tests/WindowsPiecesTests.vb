@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 Public Class WindowsPiecesTests
 
     Private Shared Function OpenTopic(topic As String) As lorveTo.Main
