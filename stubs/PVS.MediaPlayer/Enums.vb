@@ -17,20 +17,12 @@ Namespace PVS.MediaPlayer
 
     ''' <summary>How the video is laid out in the display window (kept, not used for drawing).</summary>
     Public Enum DisplayMode
-        Normal
-        Center
-        Stretch
-        Zoom
         ZoomAndCenter
-        SizeToFit
-        Manual
     End Enum
 
     ''' <summary>What is made full screen. The stand-in makes the display window's form full screen in every mode.</summary>
     Public Enum FullScreenMode
-        Display
         Parent
-        Form
     End Enum
 
     ''' <summary>What a position slider covers: the whole media (Track) or the start-to-stop section (Progress).</summary>
@@ -41,17 +33,12 @@ Namespace PVS.MediaPlayer
 
     ''' <summary>Layout of a display clone (kept, not used for drawing).</summary>
     Public Enum CloneLayout
-        Stretch
         Zoom
-        Cover
     End Enum
 
     ''' <summary>Quality of a display clone (kept, not used for drawing).</summary>
     Public Enum CloneQuality
         Auto
-        High
-        Normal
-        Low
     End Enum
 
 End Namespace

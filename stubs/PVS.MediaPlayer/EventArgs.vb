@@ -65,12 +65,6 @@ Namespace PVS.MediaPlayer
             End Get
         End Property
 
-        Public ReadOnly Property ChannelCount As Integer
-            Get
-                Return _channels.Length
-            End Get
-        End Property
-
         ''' <summary>One value per channel: (0) left, (1) right.</summary>
         Public ReadOnly Property ChannelsValues As Single()
             Get

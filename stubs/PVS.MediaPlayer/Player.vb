@@ -9,9 +9,9 @@ Namespace PVS.MediaPlayer
     Public Class Player
         Implements IDisposable
 
-        Friend Const ErrorFileNotFound As Integer = &H80070002
-        Friend Const ErrorInvalidArgument As Integer = &H80070057
-        Friend Const ErrorDisposed As Integer = &H80004004 ' E_ABORT
+        Private Const ErrorFileNotFound As Integer = &H80070002
+        Private Const ErrorInvalidArgument As Integer = &H80070057
+        Private Const ErrorDisposed As Integer = &H80004004 ' E_ABORT
         Private Const TickInterval As Integer = 100
 
         ' Playback state.
@@ -280,10 +280,6 @@ Namespace PVS.MediaPlayer
 
 #Region "Play, Pause, Resume, Stop"
 
-        Public Sub Play(fileName As String)
-            Play(fileName, TimeSpan.Zero, TimeSpan.Zero)
-        End Sub
-
         ''' <summary>
         ''' Plays a file from startTime to stopTime (Zero: to the end of the media). A missing file
         ''' sets LastError and plays nothing. A file playing already is replaced.
@@ -321,8 +317,7 @@ Namespace PVS.MediaPlayer
             _clock.Start()
 
             _sliders.UpdatePosition()
-            _display.Refresh()
-            _clones.Refresh()
+            Repaint()
             _events.OnPositionChanged(_position.Ticks, TimeToStop.Ticks)
         End Sub
 
@@ -330,22 +325,26 @@ Namespace PVS.MediaPlayer
             If _disposed OrElse Not _playing OrElse _paused Then Return
             AdvanceClock()
             _paused = True
-            _display.Refresh()
-            _clones.Refresh()
+            Repaint()
         End Sub
 
         Public Sub [Resume]()
             If _disposed OrElse Not _playing OrElse Not _paused Then Return
             _paused = False
             _lastTick = _watch.Elapsed
-            _display.Refresh()
-            _clones.Refresh()
+            Repaint()
         End Sub
 
         ''' <summary>Stops playback; MediaEnded comes with StopReason.UserStop.</summary>
         Public Sub [Stop]()
             If _disposed OrElse Not _playing Then Return
             EndPlayback(StopReason.UserStop)
+        End Sub
+
+        ''' <summary>Repaints the display window and its clones.</summary>
+        Private Sub Repaint()
+            _display.Refresh()
+            _clones.Refresh()
         End Sub
 
         ''' <summary>Ends playback and raises the level (-1) and MediaEnded events.</summary>
@@ -371,8 +370,7 @@ Namespace PVS.MediaPlayer
         ''' <summary>Brings sliders and displays to the stopped state; raises level -1 if something was playing.</summary>
         Private Sub AfterClose(wasPlaying As Boolean)
             _sliders.UpdatePosition()
-            _display.Refresh()
-            _clones.Refresh()
+            Repaint()
             If wasPlaying Then _events.OnOutputLevelChanged(-1.0F, New Single() {-1.0F, -1.0F})
         End Sub
 
@@ -389,8 +387,7 @@ Namespace PVS.MediaPlayer
             If e <> TimeSpan.MaxValue AndAlso time > e Then time = e
             _position = time
             _sliders.UpdatePosition()
-            _display.Refresh()
-            _clones.Refresh()
+            Repaint()
             _events.OnPositionChanged(_position.Ticks, TimeToStop.Ticks)
         End Sub
 
@@ -429,8 +426,7 @@ Namespace PVS.MediaPlayer
                 If Not _playing Then Return ' a handler stopped it
             End If
 
-            _display.Refresh()
-            _clones.Refresh()
+            Repaint()
             If _has.Audio Then RaiseOutputLevel()
         End Sub
 

@@ -13,7 +13,7 @@ Namespace PVS.MediaPlayer
         Private _dragger As FormDragger
         Private _dragEnabled As Boolean
         Private _mode As DisplayMode = DisplayMode.ZoomAndCenter
-        Private _fullScreenMode As FullScreenMode = FullScreenMode.Display
+        Private _fullScreenMode As FullScreenMode
 
         ' Full screen: the form made full screen and what it had before.
         Private _fullScreen As Boolean
@@ -233,52 +233,32 @@ Namespace PVS.MediaPlayer
             _player = player
         End Sub
 
-        Public Sub Add(clone As Control)
-            Add(clone, New CloneProperties())
-        End Sub
-
         ''' <summary>Adds a clone (a control already added gets the new properties).</summary>
         Public Sub Add(clone As Control, properties As CloneProperties)
             If clone Is Nothing Then Return
             If properties Is Nothing Then properties = New CloneProperties()
             Dim entry As CloneEntry = Find(clone)
-            If entry IsNot Nothing Then
-                entry.Properties = properties.Copy()
-            Else
+            If entry Is Nothing Then
                 entry = New CloneEntry()
                 entry.Control = clone
-                entry.Properties = properties.Copy()
                 Dim props As CloneEntry = entry
                 entry.Dragger = New FormDragger(clone, Function() props.Properties.DragEnabled AndAlso _player.Playing AndAlso Not _player.Display.FullScreen)
                 AddHandler clone.Paint, AddressOf Clone_Paint
                 _clones.Add(entry)
             End If
+            entry.Properties = properties.Copy()
             If Not clone.IsDisposed Then clone.Invalidate()
         End Sub
 
-        Public Sub Remove(clone As Control)
-            Dim entry As CloneEntry = Find(clone)
-            If entry Is Nothing Then Return
-            Drop(entry)
-            _clones.Remove(entry)
-        End Sub
-
-        Public Sub RemoveAll()
+        ''' <summary>Lets go of every clone (on Dispose).</summary>
+        Friend Sub RemoveAll()
             For Each entry As CloneEntry In _clones
-                Drop(entry)
+                RemoveHandler entry.Control.Paint, AddressOf Clone_Paint
+                entry.Dragger.Detach()
+                If Not entry.Control.IsDisposed Then entry.Control.Invalidate()
             Next
             _clones.Clear()
         End Sub
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return _clones.Count
-            End Get
-        End Property
-
-        Public Function Contains(clone As Control) As Boolean
-            Return Find(clone) IsNot Nothing
-        End Function
 
         Friend Sub Refresh()
             For Each entry As CloneEntry In _clones
@@ -292,12 +272,6 @@ Namespace PVS.MediaPlayer
             Next
             Return Nothing
         End Function
-
-        Private Sub Drop(entry As CloneEntry)
-            RemoveHandler entry.Control.Paint, AddressOf Clone_Paint
-            entry.Dragger.Detach()
-            If Not entry.Control.IsDisposed Then entry.Control.Invalidate()
-        End Sub
 
         Private Sub Clone_Paint(sender As Object, e As PaintEventArgs)
             _player.Display.PaintMedia(DirectCast(sender, Control), e.Graphics)
@@ -318,20 +292,6 @@ Namespace PVS.MediaPlayer
         Public Sub Add(form As Form)
             If form IsNot Nothing AndAlso Not _forms.Contains(form) Then _forms.Add(form)
         End Sub
-
-        Public Sub Remove(form As Form)
-            _forms.Remove(form)
-        End Sub
-
-        Public Sub RemoveAll()
-            _forms.Clear()
-        End Sub
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return _forms.Count
-            End Get
-        End Property
 
         ''' <summary>Seconds of mouse inactivity before the cursor is hidden (0 or more).</summary>
         Public Property Delay As Integer
@@ -365,20 +325,6 @@ Namespace PVS.MediaPlayer
         Public Sub Add(form As Form)
             If form IsNot Nothing AndAlso Not _forms.Contains(form) Then _forms.Add(form)
         End Sub
-
-        Public Sub Remove(form As Form)
-            _forms.Remove(form)
-        End Sub
-
-        Public Sub RemoveAll()
-            _forms.Clear()
-        End Sub
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return _forms.Count
-            End Get
-        End Property
 
     End Class
 

@@ -140,13 +140,6 @@ Namespace PVS.MediaPlayer
             End Get
         End Property
 
-        ''' <summary>True when something plays (video or audio).</summary>
-        Public ReadOnly Property Media As Boolean
-            Get
-                Return _video OrElse _audio
-            End Get
-        End Property
-
         Friend Sub SetStreams(video As Boolean, audio As Boolean)
             _video = video
             _audio = audio

@@ -1,7 +1,6 @@
 ' Stand-in for the author's control library (tsaControls), which cannot be had.
 ' Written from what the program's forms set, call and handle.
 
-Imports System.Collections
 
 Namespace tsaControls
 
@@ -145,7 +144,9 @@ Namespace tsaControls
                 e.DrawDefault = True
             ElseIf View <> View.Details Then
                 ' In Details view the cells are drawn in OnDrawSubItem.
-                DrawSelected(e.Graphics, e.Item, e.Bounds)
+                Dim large As Boolean = (View = View.LargeIcon OrElse View = View.Tile)
+                DrawSelected(e.Graphics, e.Item, e.Bounds, e.Item.Text,
+                             ItemImage(e.Item, If(large, LargeImageList, SmallImageList)), TextFormatFlags.NoPrefix)
             End If
             MyBase.OnDrawItem(e)
         End Sub
@@ -154,33 +155,23 @@ Namespace tsaControls
             If Not DrawsItem(e.Item) Then
                 e.DrawDefault = True
             Else
-                Using br As New SolidBrush(_selectedColor)
-                    e.Graphics.FillRectangle(br, e.Bounds)
-                End Using
-                Dim r As Rectangle = e.Bounds
-                If e.ColumnIndex = 0 Then
-                    Dim img As Image = ItemImage(e.Item, SmallImageList)
-                    If img IsNot Nothing Then
-                        e.Graphics.DrawImage(img, r.X + 2, r.Y + (r.Height - img.Height) \ 2, img.Width, img.Height)
-                        r = New Rectangle(r.X + img.Width + 4, r.Y, Math.Max(0, r.Width - img.Width - 4), r.Height)
-                    End If
-                End If
-                TextRenderer.DrawText(e.Graphics, e.SubItem.Text, e.Item.Font, r, e.Item.ForeColor,
-                                      TextFormatFlags.Left Or TextFormatFlags.VerticalCenter Or
-                                      TextFormatFlags.SingleLine Or TextFormatFlags.EndEllipsis)
+                ' The item's image goes in the first column only.
+                DrawSelected(e.Graphics, e.Item, e.Bounds, e.SubItem.Text,
+                             If(e.ColumnIndex = 0, ItemImage(e.Item, SmallImageList), Nothing), TextFormatFlags.Default)
             End If
             MyBase.OnDrawSubItem(e)
         End Sub
 
-        ''' <summary>Draws a selected item (not in Details view): SelectedColor, its image, its text.</summary>
-        Private Sub DrawSelected(g As Graphics, item As ListViewItem, bounds As Rectangle)
+        ''' <summary>
+        ''' Draws a selected item, or in Details view one cell of it: SelectedColor, the image (if
+        ''' any), the text with the given flags plus the layout's own.
+        ''' </summary>
+        Private Sub DrawSelected(g As Graphics, item As ListViewItem, bounds As Rectangle, text As String, img As Image, flags As TextFormatFlags)
             Using br As New SolidBrush(_selectedColor)
                 g.FillRectangle(br, bounds)
             End Using
-            Dim large As Boolean = (View = View.LargeIcon OrElse View = View.Tile)
-            Dim img As Image = ItemImage(item, If(large, LargeImageList, SmallImageList))
             Dim textRect As Rectangle = bounds
-            Dim flags As TextFormatFlags = TextFormatFlags.EndEllipsis Or TextFormatFlags.NoPrefix
+            flags = flags Or TextFormatFlags.EndEllipsis
             If View = View.LargeIcon Then
                 ' Image centred at the top, text centred below it.
                 If img IsNot Nothing Then
@@ -196,7 +187,7 @@ Namespace tsaControls
                 End If
                 flags = flags Or TextFormatFlags.Left Or TextFormatFlags.VerticalCenter Or TextFormatFlags.SingleLine
             End If
-            TextRenderer.DrawText(g, item.Text, item.Font, textRect, item.ForeColor, flags)
+            TextRenderer.DrawText(g, text, item.Font, textRect, item.ForeColor, flags)
         End Sub
 
         Private Shared Function ItemImage(item As ListViewItem, list As ImageList) As Image

@@ -1,7 +1,6 @@
 ' Stand-in for the author's control library (tsaControls), which cannot be had.
 ' Written from what the program's forms set, call and handle.
 
-Imports System.Drawing.Drawing2D
 
 Namespace tsaControls
 
