@@ -14,10 +14,6 @@ Public Class FormsTests
         Return If(t, o.GetType()).GetField(name, NonPublic).GetValue(o)
     End Function
 
-    Private Shared Sub Raise(c As Control, method As String, e As EventArgs)
-        GetType(Control).GetMethod(method, NonPublic).Invoke(c, {e})
-    End Sub
-
     ''' <summary>A left click on a switch: pressed and released over it.</summary>
     Private Shared Sub Flip(c As Control)
         Dim e As New MouseEventArgs(MouseButtons.Left, 1, c.Width \ 2, c.Height \ 2, 0)

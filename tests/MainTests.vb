@@ -23,11 +23,6 @@ Public Class MainTests
         Return list.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray()
     End Function
 
-    ''' <summary>Calls the list's protected On... method, which raises the event Main handles.</summary>
-    Private Shared Sub Raise(list As ListView, method As String, e As EventArgs)
-        GetType(ListView).GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(list, {e})
-    End Sub
-
     ''' <summary>Drags topic number source onto topic number target (DragEnter, then DragDrop at its point on screen); gives DragEnter's effect.</summary>
     Private Shared Function Drag(lv As ListView, source As Integer, target As Integer) As DragDropEffects
         lv.Items(source).Selected = True

@@ -20,11 +20,6 @@ Public Class PlayerTests
         UI.Pump(100)
     End Sub
 
-    ' Raises a control's event through its protected On... method.
-    Private Shared Sub Raise(c As Control, method As String, e As EventArgs)
-        c.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {e})
-    End Sub
-
     Private Shared Sub Press(c As Control, key As Char)
         Raise(c, "OnKeyPress", New KeyPressEventArgs(key))
     End Sub

@@ -33,7 +33,7 @@ Public Class StartTests
                                  Dim oSeleccion As lorveTo.Seleccion = CType(f, lorveTo.Seleccion)
                                  pregunta = oSeleccion.Pregunta
                                  oSeleccion.ListBox1.SelectedIndex = 2
-                                 oSeleccion.ListBox1.GetType().GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oSeleccion.ListBox1, {EventArgs.Empty})
+                                 UI.Raise(oSeleccion.ListBox1, "OnClick", EventArgs.Empty)
                              End Sub)
                    Dim oMain As lorveTo.Main = CType(Start(), lorveTo.Main)
                    oMain.Show()

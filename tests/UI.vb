@@ -87,6 +87,11 @@ Public Module UI
                End Sub)
     End Sub
 
+    ''' <summary>Raises a control's event through its protected On... method, as the control does.</summary>
+    Public Sub Raise(c As Control, method As String, e As EventArgs)
+        c.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {e})
+    End Sub
+
     Public Function Controls(parent As Control) As IEnumerable(Of Control)
         Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Controls(c)))
     End Function
