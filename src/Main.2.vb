@@ -68,11 +68,11 @@ Partial Public Class Main
             tvSessions.Select()
             ChangeConfig()
             ' The size comes first, and the outer splitter before the inner one: a split container
-            ' keeps its proportions when it is resized. Missing or non-numeric keys make CInt throw
-            ' here. The rest of this block is skipped, but loading continues with the current size.
+            ' keeps its proportions when it is resized. Missing or non-numeric keys make Integer.Parse
+            ' throw here. The rest of this block is skipped, but loading continues with the current size.
             Try
-                Me.Width = CInt(GetKey("MainWidth"))
-                Me.Height = CInt(GetKey("MainHeight"))
+                Me.Width = Integer.Parse(GetKey("MainWidth"))
+                Me.Height = Integer.Parse(GetKey("MainHeight"))
                 SplitContainer1.SplitterDistance = Conf_Split1Distance
                 SplitContainer2.SplitterDistance = Conf_Split2Distance
             Catch ex As Exception
@@ -206,8 +206,7 @@ Partial Public Class Main
 
     Private Sub AbrePrograma()
         Try
-            OpenFileDialog2.ShowDialog()
-            If OpenFileDialog2.FileName <> Nothing Then
+            If OpenFileDialog2.ShowDialog() = DialogResult.OK AndAlso OpenFileDialog2.FileName <> Nothing Then
                 ' Only files whose root element is exactly PROGRAMA are accepted, and the check is
                 ' case-sensitive. The path is stored relative, and the whole startup runs again.
                 ' Other files are ignored without a message.

@@ -199,8 +199,9 @@ Public Class Seleccion
             ' The selected item is the row index added in FillDataTable, so it picks the matching
             ' row's Id.
             SelectedOpion = ListData.Rows(ListBox1.SelectedItems(0))("Id").ToString
-            ' Hide keeps the form alive so the caller can still read SelectedOpion.
-            Hide()
+            ' Setting DialogResult ends ShowDialog and keeps the form alive, so the caller can
+            ' still read SelectedOpion.
+            DialogResult = DialogResult.OK
         End If
 
     End Sub

@@ -55,7 +55,6 @@ Partial Class SplashScreen
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "lorveTo"
-        Me.TopMost = True
         Me.ResumeLayout(False)
 
     End Sub

@@ -210,6 +210,13 @@ Public Class MainTests
                                Assert.Equal("Programa de prueba", oMain.TsaFlatFormHeader1.TitleText)
                            End If
                        Next
+                       ' Another program made current, then Cancel: the one the dialog remembers is not taken.
+                       SetKey("Program", program)
+                       UI.Answer(Function(f) f.Text = "Seleccione el programa",
+                                 Sub(f) UI.Controls(f).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Cancel").PerformClick())
+                       oMain.mnuAbrir.PerformClick()
+                       UI.Pump(300)
+                       Assert.Equal(program, GetKey("Program"))
                    Finally
                        done = True
                        oMain.Dispose()

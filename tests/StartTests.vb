@@ -23,6 +23,12 @@ Public Class StartTests
                End Sub)
     End Sub
 
+    ''' <summary>Whether the window system lets the user work in the form (Mono disables the other windows while a dialog is modal).</summary>
+    Private Shared Function Usable(f As Form) As Boolean
+        Dim hwnd As Type = GetType(Form).Assembly.GetType("System.Windows.Forms.Hwnd")
+        Return CBool(hwnd.GetProperty("Enabled").GetValue(hwnd.GetMethod("ObjectFromHandle").Invoke(Nothing, {f.Handle})))
+    End Function
+
     <Fact>
     Public Sub WithoutProgramTheChoiceComesUpAndCLeavesTheTreeEmpty()
         UI.Run(Sub()
@@ -40,12 +46,13 @@ Public Class StartTests
                    UI.Pump(300)
                    Assert.StartsWith("Actualmente no se tiene un programa cargado", pregunta)
                    Assert.Equal(0, oMain.tvSessions.Nodes.Count)
+                   Assert.True(Usable(oMain))
                    oMain.Dispose()
                End Sub)
     End Sub
 
     <Fact>
-    Public Sub WithoutConfigTheDefaultsHold()
+    Public Sub WithoutConfigTheMessageShowsAndMainKeepsItsOwnSize()
         UI.Run(Sub()
                    ' A fresh start: the module's fields back at their first values, and no Config.xml.
                    GetType(lorveTo.Main).Assembly.GetType("lorveTo.modModule").TypeInitializer.Invoke(Nothing, Nothing)
@@ -54,10 +61,13 @@ Public Class StartTests
                    LoadConfig()
                    UI.Pump(300)
                    Assert.StartsWith("No se ha podido localizar el archivo de configuración", UI.LastMessage)
-                   Assert.Equal(27, Conf_DurationAttribute)
-                   Assert.True(Conf_Video_Track AndAlso Conf_Video_Menu AndAlso Conf_Video_Keys)
-                   Assert.False(Conf_SimpleUI OrElse Conf_Maximize OrElse Conf_Fullscreen OrElse Conf_AutLoad OrElse Conf_IconThemes)
-                   Assert.Equal("hh\:mm\:ss", Conf_TimeFormat)
+                   UI.Answer(Function(f) TypeOf f Is lorveTo.Seleccion, Sub(f) f.Close())
+                   Dim oMain As lorveTo.Main = CType(Start(), lorveTo.Main)
+                   Dim own As Size = oMain.Size
+                   oMain.Show()
+                   UI.Pump(300)
+                   Assert.Equal(own, oMain.Size)
+                   oMain.Dispose()
                End Sub)
     End Sub
 

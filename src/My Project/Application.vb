@@ -8,6 +8,7 @@ Namespace My
 
         Public Sub New()
             MyBase.New(ApplicationServices.AuthenticationMode.Windows)
+            Me.EnableVisualStyles = True
             Me.ShutdownStyle = ApplicationServices.ShutdownMode.AfterMainFormCloses
         End Sub
 
