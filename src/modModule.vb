@@ -273,8 +273,8 @@ Module modModule
             End If
 
             ' Uses the same base as GetFullPath. Every case-sensitive occurrence of the base is
-            ' removed, then one leading backslash. For example, base C:\App and C:\App\v\a.mp4
-            ' give v\a.mp4. Paths outside the base come back unchanged.
+            ' removed, then one leading path separator of the platform. For example, base C:\App
+            ' and C:\App\v\a.mp4 give v\a.mp4. Paths outside the base come back unchanged.
             If sPath.Contains(xPath) Then
                 sPath = sPath.Replace(xPath, "")
                 If Mid(sPath, 1, 1) = Path.DirectorySeparatorChar Then sPath = Mid(sPath, 2, sPath.Length)

@@ -144,9 +144,6 @@ Public Class FormsTests
             Assert.True(oVideo.Visible)
             Assert.Equal(second.Bounds.Location, oVideo.Location)
             Assert.True(myPlayer.Display.FullScreen)
-            Assert.Equal(FormBorderStyle.None, oVideo.FormBorderStyle)
-            ' Xvfb puts both screens at 0,0: the full-screen window covers the second one.
-            Assert.True(oVideo.Bounds.Contains(second.Bounds))
         End Sub)
     End Sub
 

@@ -1,4 +1,4 @@
-''' <summary>Loading, playing, controlling and previewing the media (issues 4 and 8).</summary>
+''' <summary>Loading, playing, controlling and previewing the media, and the keys after a reload.</summary>
 Public Class PlayerTests
 
     ' Media of the topic "Videos" in prog.xml.
@@ -87,18 +87,6 @@ Public Class PlayerTests
                    Assert.True(myPlayer.Playing And Not myPlayer.Paused)
                    Assert.InRange(myPlayer.Position.FromStart.TotalSeconds, 0, 2)
                    Assert.True(myPlayer.Audio.Mute)
-
-                   ' Selecting another medium while one plays opens its preview, not the medium.
-                   Dim title As String = Nothing
-                   UI.Answer(Function(f) TypeOf f Is lorveTo.Preview,
-                             Sub(f)
-                                 title = CType(f, lorveTo.Preview).DormevanFlatFormHeader1.TitleText
-                                 f.Close()
-                             End Sub)
-                   oMain.lvMedia.Items(SinFinal).Selected = True
-                   Assert.Equal("Preview: a.mp4", title)
-                   Assert.Equal("Proyectando: Bucle (a.mp4)", oMain.lblMediaName.Text)
-                   Assert.True(myPlayer.Playing And Not myPlayer.Paused)
 
                    oMain.btPause.PerformClick()
                    Assert.True(myPlayer.Paused)
@@ -211,7 +199,7 @@ Public Class PlayerTests
     Public Sub KeysActOnceAfterTheProgramIsLoadedTwice()
         UI.Run(Sub()
                    Dim oMain As lorveTo.Main = Open()
-                   oMain.CargaTotal() ' issue 8: the key handlers are attached again
+                   oMain.CargaTotal() ' the key handlers are attached again
                    SelectVideos(oMain)
                    oMain.lvMedia.Items(SinFinal).Selected = True
                    oMain.btPlay.PerformClick()

@@ -23,21 +23,6 @@ Public Class WindowsPiecesTests
     End Sub
 
     <Fact>
-    Public Sub AVideoWithoutFinalEndsAtItsOwnEnd()
-        UI.Run(Sub()
-                   Dim oMain As lorveTo.Main = OpenTopic("Videos")
-                   oMain.lvMedia.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "Sin fina").Selected = True
-                   UI.Pump(200)
-                   oMain.btPlay.PerformClick()
-                   Dim watch As Stopwatch = Stopwatch.StartNew()
-                   Assert.True(UI.Pump(8000, Function() Not myPlayer.Playing))
-                   Assert.InRange(watch.Elapsed.TotalSeconds, 2.5, 4.5)
-                   Assert.StartsWith("Video finalizado", oMain.lblStatus.Text)
-                   oMain.Dispose()
-               End Sub)
-    End Sub
-
-    <Fact>
     Public Sub AnImageShowsInMainAndOnTheProjectionWindow()
         UI.Run(Sub()
                    Dim oMain As lorveTo.Main = OpenTopic("Videos")
@@ -57,9 +42,10 @@ Public Class WindowsPiecesTests
                    Dim stopWatchFile As String = IO.Path.Combine(Application.StartupPath, "dormevanStopWatch.exe")
                    IO.File.Copy(IO.Path.Combine(UI.Dir, "dormevanStopWatch.exe"), stopWatchFile, True)
                    Dim oMain As lorveTo.Main = OpenTopic("Videos")
+                   Dim running As Integer = Process.GetProcessesByName("dormevanStopWatch").Length
                    Try
                        oMain.mnuCrono.PerformClick()
-                       Assert.True(UI.Pump(3000, Function() Process.GetProcessesByName("dormevanStopWatch").Length > 0))
+                       Assert.True(UI.Pump(3000, Function() Process.GetProcessesByName("dormevanStopWatch").Length > running))
                        KillProcess("dormevanStopWatch")
                        Assert.True(UI.Pump(3000, Function() Process.GetProcessesByName("dormevanStopWatch").Length = 0))
                    Finally

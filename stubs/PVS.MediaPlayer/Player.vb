@@ -75,15 +75,8 @@ Namespace PVS.MediaPlayer
             Select Case errorCode
                 Case 0 : Return "The operation completed successfully"
                 Case &H80004001 : Return "Not implemented"
-                Case &H80004002 : Return "No such interface supported"
-                Case &H80004003 : Return "Invalid pointer"
                 Case &H80004004 : Return "Operation aborted"
-                Case &H80004005 : Return "Unspecified error"
-                Case &H8000FFFF : Return "Catastrophic failure"
                 Case &H80070002 : Return "The system cannot find the file specified"
-                Case &H80070003 : Return "The system cannot find the path specified"
-                Case &H80070005 : Return "Access is denied"
-                Case &H8007000E : Return "Not enough memory resources are available to complete this operation"
                 Case &H80070057 : Return "The parameter is incorrect"
                 Case Else : Return "Unknown error (0x" & errorCode.ToString("X8") & ")"
             End Select
@@ -447,15 +440,11 @@ Namespace PVS.MediaPlayer
 
 #Region "Files"
 
-        ''' <summary>The path to open, or Nothing when there is no such file. Backslashes are tried as slashes too.</summary>
+        ''' <summary>The path to open, or Nothing when there is no such file.</summary>
         Private Shared Function ResolvePath(fileName As String) As String
             If String.IsNullOrEmpty(fileName) Then Return Nothing
             Try
                 If File.Exists(fileName) Then Return fileName
-                If Path.DirectorySeparatorChar = "/"c AndAlso fileName.Contains("\") Then
-                    Dim other As String = fileName.Replace("\"c, "/"c)
-                    If File.Exists(other) Then Return other
-                End If
             Catch ex As Exception
             End Try
             Return Nothing

@@ -279,10 +279,9 @@ Namespace PVS.MediaPlayer
 
     End Class
 
-    ''' <summary>Forms whose mouse cursor the player hides (Player.CursorHide): kept only.</summary>
+    ''' <summary>Hiding the mouse cursor over the player's forms (Player.CursorHide): kept only, Add keeps nothing.</summary>
     Public Class PlayerCursorHide
 
-        Private ReadOnly _forms As New List(Of Form)
         Private _delay As Integer = 3
         Private _enabled As Boolean = True
 
@@ -290,7 +289,6 @@ Namespace PVS.MediaPlayer
         End Sub
 
         Public Sub Add(form As Form)
-            If form IsNot Nothing AndAlso Not _forms.Contains(form) Then _forms.Add(form)
         End Sub
 
         ''' <summary>Seconds of mouse inactivity before the cursor is hidden (0 or more).</summary>
@@ -314,16 +312,13 @@ Namespace PVS.MediaPlayer
 
     End Class
 
-    ''' <summary>Forms whose taskbar button shows the progress (Player.TaskbarProgress): kept only, there is no taskbar here.</summary>
+    ''' <summary>Progress on the forms' taskbar buttons (Player.TaskbarProgress): kept only, there is no taskbar here.</summary>
     Public Class PlayerTaskbarProgress
-
-        Private ReadOnly _forms As New List(Of Form)
 
         Friend Sub New()
         End Sub
 
         Public Sub Add(form As Form)
-            If form IsNot Nothing AndAlso Not _forms.Contains(form) Then _forms.Add(form)
         End Sub
 
     End Class

@@ -5,8 +5,8 @@
 Namespace tsaControls
 
     ''' <summary>
-    ''' Side band of a form: a gradient with a border, an optional icon at the top (Image, or the
-    ''' form's Icon with IconForm) and InfoText written up the band from the bottom.
+    ''' Side band of a form: a gradient with a border and InfoText written up the band from the
+    ''' bottom.
     ''' </summary>
     Public Class tsaInfoPanel
         Inherits Panel
@@ -19,9 +19,6 @@ Namespace tsaControls
         Private _infoText As String = ""
         Private _infoColor As Color = Color.White
         Private _infoFont As Font = New Font("Microsoft Sans Serif", 13.75!)
-        Private _image As Image
-        Private _iconVisible As Boolean
-        Private _iconForm As Boolean
 
         Public Sub New()
             SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or
@@ -110,38 +107,10 @@ Namespace tsaControls
             End Set
         End Property
 
-        ''' <summary>Picture shown at the top of the band when IconVisible.</summary>
+        ''' <summary>Kept only: the program's one band shows no icon (IconVisible False).</summary>
         Public Property Image As Image
-            Get
-                Return _image
-            End Get
-            Set(value As Image)
-                _image = value
-                Invalidate()
-            End Set
-        End Property
-
-        ''' <summary>Shows the icon (Image, or the form's Icon with IconForm) at the top.</summary>
         Public Property IconVisible As Boolean
-            Get
-                Return _iconVisible
-            End Get
-            Set(value As Boolean)
-                _iconVisible = value
-                Invalidate()
-            End Set
-        End Property
-
-        ''' <summary>The icon shown is the form's Icon instead of Image.</summary>
         Public Property IconForm As Boolean
-            Get
-                Return _iconForm
-            End Get
-            Set(value As Boolean)
-                _iconForm = value
-                Invalidate()
-            End Set
-        End Property
 
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
             Dim r As Rectangle = ClientRectangle
@@ -157,23 +126,7 @@ Namespace tsaControls
                 End Using
             End If
 
-            ' Icon at the top, as wide as the band less a margin.
             Dim pad As Integer = _borderWidth + 4
-            Dim iconBottom As Integer = pad
-            If _iconVisible Then
-                Dim side As Integer = Math.Max(0, Math.Min(r.Width - 2 * pad, 48))
-                Dim ir As New Rectangle((r.Width - side) \ 2, pad, side, side)
-                If side > 0 Then
-                    Dim f As Form = FindForm()
-                    If _iconForm AndAlso f IsNot Nothing AndAlso f.Icon IsNot Nothing Then
-                        g.DrawIcon(f.Icon, ir)
-                        iconBottom = ir.Bottom + 4
-                    ElseIf Not _iconForm AndAlso _image IsNot Nothing Then
-                        g.DrawImage(_image, ir)
-                        iconBottom = ir.Bottom + 4
-                    End If
-                End If
-            End If
 
             ' Text rotated to read upwards, starting near the bottom, centred across the band.
             If _infoText.Length > 0 Then

@@ -6,8 +6,7 @@ Namespace tsaControls
 
     ''' <summary>
     ''' ListView that colours its rows: every other row in AlterRowColor (AlterRowColors) and the
-    ''' selected items in SelectedColor (ColorSelected), and sorts by a column when its header is
-    ''' clicked (SortInColumnClick). Row colours are the items' BackColor, set again when the
+    ''' selected items in SelectedColor (ColorSelected). Row colours are the items' BackColor, set again when the
     ''' selection changes. The selected items are drawn here (OwnerDraw while ColorSelected),
     ''' since the framework paints selected items in the system highlight whatever their BackColor;
     ''' every other item is drawn by the framework.
@@ -20,8 +19,6 @@ Namespace tsaControls
         Private _colorSelected As Boolean
         Private _selectedColor As Color = Color.SteelBlue
         Private _borderColor As Color = Color.FromArgb(64, 64, 64)
-        Private sortColumn As Integer = -1
-        Private sortOrder As SortOrder = SortOrder.None
 
         Public Property AlterRowColors As Boolean
             Get
@@ -77,7 +74,7 @@ Namespace tsaControls
             End Set
         End Property
 
-        ''' <summary>A click on a column header sorts by that column (a second click reverses).</summary>
+        ''' <summary>Kept only: the program's lists have no columns to click.</summary>
         Public Property SortInColumnClick As Boolean
 
         ''' <summary>Back colour that the item should have now (the list's own when no rule applies).</summary>
@@ -115,56 +112,24 @@ Namespace tsaControls
             ColorRows()
         End Sub
 
-        Protected Overrides Sub OnColumnClick(e As ColumnClickEventArgs)
-            MyBase.OnColumnClick(e)
-            If Not SortInColumnClick Then Return
-            If e.Column = sortColumn AndAlso sortOrder = SortOrder.Ascending Then
-                sortOrder = SortOrder.Descending
-            Else
-                sortOrder = SortOrder.Ascending
-            End If
-            sortColumn = e.Column
-            ListViewItemSorter = New ColumnSorter(sortColumn, sortOrder)
-            Sort()
-            ColorRows()
-        End Sub
-
 #Region "Drawing the selected items"
         Private Function DrawsItem(item As ListViewItem) As Boolean
             Return _colorSelected AndAlso item IsNot Nothing AndAlso item.Selected
         End Function
 
-        Protected Overrides Sub OnDrawColumnHeader(e As DrawListViewColumnHeaderEventArgs)
-            e.DrawDefault = True
-            MyBase.OnDrawColumnHeader(e)
-        End Sub
-
         Protected Overrides Sub OnDrawItem(e As DrawListViewItemEventArgs)
             If Not DrawsItem(e.Item) Then
                 e.DrawDefault = True
-            ElseIf View <> View.Details Then
-                ' In Details view the cells are drawn in OnDrawSubItem.
-                Dim large As Boolean = (View = View.LargeIcon OrElse View = View.Tile)
-                DrawSelected(e.Graphics, e.Item, e.Bounds, e.Item.Text,
-                             ItemImage(e.Item, If(large, LargeImageList, SmallImageList)), TextFormatFlags.NoPrefix)
+            Else
+                ' The program's lists show large icons or tiles, both from LargeImageList.
+                DrawSelected(e.Graphics, e.Item, e.Bounds, e.Item.Text, ItemImage(e.Item, LargeImageList), TextFormatFlags.NoPrefix)
             End If
             MyBase.OnDrawItem(e)
         End Sub
 
-        Protected Overrides Sub OnDrawSubItem(e As DrawListViewSubItemEventArgs)
-            If Not DrawsItem(e.Item) Then
-                e.DrawDefault = True
-            Else
-                ' The item's image goes in the first column only.
-                DrawSelected(e.Graphics, e.Item, e.Bounds, e.SubItem.Text,
-                             If(e.ColumnIndex = 0, ItemImage(e.Item, SmallImageList), Nothing), TextFormatFlags.Default)
-            End If
-            MyBase.OnDrawSubItem(e)
-        End Sub
-
         ''' <summary>
-        ''' Draws a selected item, or in Details view one cell of it: SelectedColor, the image (if
-        ''' any), the text with the given flags plus the layout's own.
+        ''' Draws a selected item: SelectedColor, the image (if any), the text with the given flags
+        ''' plus the layout's own.
         ''' </summary>
         Private Sub DrawSelected(g As Graphics, item As ListViewItem, bounds As Rectangle, text As String, img As Image, flags As TextFormatFlags)
             Using br As New SolidBrush(_selectedColor)
@@ -198,37 +163,6 @@ Namespace tsaControls
             Return list.Images(i)
         End Function
 #End Region
-
-        ''' <summary>Compares items by the text of one column (numbers as numbers).</summary>
-        Private Class ColumnSorter
-            Implements IComparer
-
-            Private ReadOnly column As Integer
-            Private ReadOnly order As SortOrder
-
-            Public Sub New(column As Integer, order As SortOrder)
-                Me.column = column
-                Me.order = order
-            End Sub
-
-            Public Function Compare(x As Object, y As Object) As Integer Implements IComparer.Compare
-                Dim a As String = CellText(DirectCast(x, ListViewItem))
-                Dim b As String = CellText(DirectCast(y, ListViewItem))
-                Dim na, nb As Double
-                Dim r As Integer
-                If Double.TryParse(a, na) AndAlso Double.TryParse(b, nb) Then
-                    r = na.CompareTo(nb)
-                Else
-                    r = String.Compare(a, b, StringComparison.CurrentCultureIgnoreCase)
-                End If
-                Return If(order = SortOrder.Descending, -r, r)
-            End Function
-
-            Private Function CellText(item As ListViewItem) As String
-                If column < item.SubItems.Count Then Return item.SubItems(column).Text
-                Return ""
-            End Function
-        End Class
 
     End Class
 
