@@ -282,15 +282,7 @@ Namespace tsaControls
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
             Dim r As Rectangle = ClientRectangle
             If r.Width <= 0 OrElse r.Height <= 0 Then Return
-            Using br As New LinearGradientBrush(r, _color1, _color2, _gradientMode)
-                e.Graphics.FillRectangle(br, r)
-            End Using
-            If _borderWidth > 0 AndAlso _borderColor.A > 0 Then
-                Using p As New Pen(_borderColor, _borderWidth)
-                    Dim o As Single = _borderWidth / 2.0!
-                    e.Graphics.DrawRectangle(p, o - 0.5!, o - 0.5!, r.Width - _borderWidth, r.Height - _borderWidth)
-                End Using
-            End If
+            PaintBand(e.Graphics, r, _color1, _color2, _gradientMode, _borderColor, _borderWidth)
             ' The title runs from the left up to the first shown button.
             Dim right As Integer = r.Width - _borderWidth
             For Each b As HeaderButton In Buttons()

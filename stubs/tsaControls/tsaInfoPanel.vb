@@ -116,16 +116,7 @@ Namespace tsaControls
             Dim r As Rectangle = ClientRectangle
             If r.Width <= 0 OrElse r.Height <= 0 Then Return
             Dim g As Graphics = e.Graphics
-            Using br As New LinearGradientBrush(r, _color1, _color2, _gradientMode)
-                g.FillRectangle(br, r)
-            End Using
-            If _borderWidth > 0 AndAlso _borderColor.A > 0 Then
-                Using p As New Pen(_borderColor, _borderWidth)
-                    Dim o As Single = _borderWidth / 2.0!
-                    g.DrawRectangle(p, o - 0.5!, o - 0.5!, r.Width - _borderWidth, r.Height - _borderWidth)
-                End Using
-            End If
-
+            PaintBand(g, r, _color1, _color2, _gradientMode, _borderColor, _borderWidth)
             Dim pad As Integer = _borderWidth + 4
 
             ' Text rotated to read upwards, starting near the bottom, centred across the band.
