@@ -54,8 +54,10 @@ Public Class StartTests
     <Fact>
     Public Sub WithoutConfigTheMessageShowsAndMainKeepsItsOwnSize()
         UI.Run(Sub()
-                   ' A fresh start: the module's fields back at their first values, and no Config.xml.
+                   ' A fresh start: the module's fields back at their first values (Conf_Program has none
+                   ' to go back to), and no Config.xml.
                    GetType(lorveTo.Main).Assembly.GetType("lorveTo.modModule").TypeInitializer.Invoke(Nothing, Nothing)
+                   Conf_Program = Nothing
                    sConfigPath = IO.Path.Combine(UI.Dir, "no-existe", "Config.xml")
                    UI.AnswerMessage("OK", "Aceptar")
                    LoadConfig()
