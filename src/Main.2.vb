@@ -343,10 +343,10 @@ Partial Public Class Main
                 Dim StartTime As System.TimeSpan
                 sMode = "8"
 
-                ' This resumes only when playback is paused and not in loaded mode. In every other
-                ' case the item is reopened from its start time, so a paused item replays from
-                ' START rather than resuming.
-                If myPlayer.Paused And myPlayer.Playing And Not bLoaded Then
+                ' This resumes only when playback is paused, not in loaded mode, and the paused
+                ' media is this item. In every other case the item is reopened from its start time,
+                ' so a paused item replays from START rather than resuming.
+                If myPlayer.Paused And myPlayer.Playing And Not bLoaded And sActualVideo = xmlMedia.GetAttribute("ID") Then
                     If Not GetMuteSound(xmlMedia) Then
                         startUnmute()
                     End If
@@ -506,6 +506,8 @@ Partial Public Class Main
             "Proyección de Video", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
             myPlayer.Stop()
             sActualVideo = Nothing
+        Else
+            Exit Sub
         End If
 
         'Para el Media PLayer, como Stop no libera la ultima foto, hay que activarla para que lo haga

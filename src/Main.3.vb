@@ -34,6 +34,8 @@ Partial Public Class Main
                 If sTema <> "" Then
                     lView = lvTemas.Items.Add(sTema)
                     lView.Tag = xmlChild
+                Else
+                    Continue For
                 End If
 
                 If lvTemas.View = View.LargeIcon Then
@@ -44,9 +46,13 @@ Partial Public Class Main
                     If Not bIsVideo Then
                         Dim sFullPath As String = GetFullPath(sFile)
                         If IO.File.Exists(sFullPath) Then
-                            ' Image.FromFile keeps the file open until the image is disposed. The
-                            ' key is "i" plus the topic ID.
-                            ImageList3.Images.Add("i" & xmlChild.GetAttribute("ID"), Image.FromFile(sFullPath))
+                            ' Image.FromFile keeps the file open until the image is disposed; the
+                            ' list keeps its own copy, so the image is disposed once added, and the
+                            ' topic's earlier copy is removed first. The key is "i" plus the topic ID.
+                            ImageList3.Images.RemoveByKey("i" & xmlChild.GetAttribute("ID"))
+                            Using oImage As Image = Image.FromFile(sFullPath)
+                                ImageList3.Images.Add("i" & xmlChild.GetAttribute("ID"), oImage)
+                            End Using
                             lView.ImageKey = "i" & xmlChild.GetAttribute("ID")
                             Continue For
                         End If
@@ -121,7 +127,7 @@ Partial Public Class Main
             If Not _TemaSeleccionado Is Nothing Then _TemaSeleccionado.ForeColor = Color.Gray
             ' With Ctrl held, the previous topic stays white as well, so several topics can look
             ' selected.
-            If My.Computer.Keyboard.CtrlKeyDown Then _TemaSeleccionado.ForeColor = Color.White
+            If My.Computer.Keyboard.CtrlKeyDown AndAlso Not _TemaSeleccionado Is Nothing Then _TemaSeleccionado.ForeColor = Color.White
             SelectedItem.ForeColor = Color.White
             _TemaSeleccionado = SelectedItem
         Catch ex As Exception
@@ -205,7 +211,10 @@ Partial Public Class Main
                 If Not bIsVideo Then
                     Dim sFullPath As String = GetFullPath(sRuta)
                     If IO.File.Exists(sFullPath) Then
-                        Me.lvMedia.LargeImageList.Images.Add(xmlChild.GetAttribute("ID"), Image.FromFile(sFullPath))
+                        Me.lvMedia.LargeImageList.Images.RemoveByKey(xmlChild.GetAttribute("ID"))
+                        Using oImage As Image = Image.FromFile(sFullPath)
+                            Me.lvMedia.LargeImageList.Images.Add(xmlChild.GetAttribute("ID"), oImage)
+                        End Using
                         lLi.ImageKey = xmlChild.GetAttribute("ID")
                         bImageKey = True
                     End If
@@ -280,6 +289,7 @@ Partial Public Class Main
             Dim oPreview As New Preview
             oPreview.xmlMedia = xmlData
             oPreview.ShowDialog()
+            oPreview.Dispose()
 
         Catch
         End Try

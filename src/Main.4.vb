@@ -49,6 +49,7 @@ Partial Public Class Main
         Try
             Dim theObj As New Options()
             theObj.ShowDialog()
+            theObj.Dispose()
             ChangeConfig()
         Catch ex As Exception
             WriteLog("mnuOpcs_Click", ex)

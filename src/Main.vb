@@ -51,8 +51,8 @@ Partial Public Class Main
 
     Public Sub SetSpacing(ByRef lView As tsaControls.tsaListView, x As Short, y As Short)
 
-        ' Spacing is the number of pixels horizontally and vertically
-        SendMessage(lView.Handle, LVM_SETICONSPACING, 0, x * 65536 + y)
+        ' Spacing is the number of pixels horizontally (low word) and vertically (high word)
+        SendMessage(lView.Handle, LVM_SETICONSPACING, 0, y * 65536 + x)
         ' The list view is redrawn so the new spacing shows at once.
         lView.Refresh()
 
@@ -90,6 +90,7 @@ Partial Public Class Main
         Splash.ShowDialog()
 
         Conf_SimpleUI = Splash.SimpleUIEnabled
+        Splash.Dispose()
         ' The choice is persisted before the menus change, so it holds for the next start.
         SetKey("SimpleUI", Conf_SimpleUI)
 
@@ -148,9 +149,9 @@ Partial Public Class Main
 
 
         End If
-        ' Width and Height are persisted only when bInit is False. They are saved on every size
-        ' change in any window state, maximized included.
-        If bInit = False Then
+        ' Width and Height are persisted only when bInit is False, and only for a normal window:
+        ' a minimized or maximized size is not the one to open with.
+        If bInit = False And Me.WindowState = FormWindowState.Normal Then
             SetKey("MainWidth", Me.Width)
             SetKey("MainHeight", Me.Height)
 

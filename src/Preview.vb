@@ -37,7 +37,9 @@ Public Class Preview
                 End If
             End If
         Catch ex As Exception
-
+            ' A file that cannot be shown or played is told in the title, as a missing one is.
+            DormevanFlatFormHeader1.TitleColor = Color.Orange
+            DormevanFlatFormHeader1.TitleText &= " *error: " & ex.Message & "*"
         End Try
     End Sub
 

@@ -124,7 +124,7 @@ Public Class Seleccion
         Dim Title As String = ListData.Rows(e.Index)("Caption").ToString
         Dim Text As String = ListData.Rows(e.Index)("Text").ToString
 
-        Dim MyPen As Pen = New Pen(New SolidBrush(Color.FromArgb(64, 64, 64)), 0.4)
+        Dim MyPen As Pen
         Dim fBrush, sBrush As Brush
 
         ' A selected card is drawn inverted, with a white fill and black text.
@@ -179,6 +179,10 @@ Public Class Seleccion
 
         ' Draw the focus rectangle for the item
         e.DrawFocusRectangle()
+
+        ' The pen and the grey brush are made for this draw; the stock brushes are not disposed.
+        MyPen.Dispose()
+        If Not sBrush Is Brushes.White Then sBrush.Dispose()
 
     End Sub
 

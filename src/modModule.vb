@@ -36,7 +36,7 @@ Module modModule
 
     Public xmlLog As Xml.XmlDocument
     <Runtime.InteropServices.DllImport("kernel32.dll", EntryPoint:="SetProcessWorkingSetSize", CharSet:=Runtime.InteropServices.CharSet.Auto, SetLastError:=True)> _
-    Private Function SetProcessWorkingSetSize(procHandle As IntPtr, min As Integer, max As Integer) As Boolean
+    Private Function SetProcessWorkingSetSize(procHandle As IntPtr, min As IntPtr, max As IntPtr) As Boolean
     End Function
     Public Sub LoadConfig()
         Try
@@ -274,8 +274,9 @@ Module modModule
 
             ' Uses the same base as GetFullPath. Every case-sensitive occurrence of the base is
             ' removed, then one leading path separator of the platform. For example, base C:\App
-            ' and C:\App\v\a.mp4 give v\a.mp4. Paths outside the base come back unchanged.
-            If sPath.Contains(xPath) Then
+            ' and C:\App\v\a.mp4 give v\a.mp4. Paths outside the base, C:\App2\a.mp4 among them,
+            ' come back unchanged.
+            If sPath.StartsWith(xPath.TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar) Then
                 sPath = sPath.Replace(xPath, "")
                 If Mid(sPath, 1, 1) = Path.DirectorySeparatorChar Then sPath = Mid(sPath, 2, sPath.Length)
             End If
@@ -331,6 +332,7 @@ ReintentarLog:
                             XML.Load(Path.Combine(Application.StartupPath, LogFile))
                             ReleaseMemmory()
                         Else
+                            XML.RemoveAll()
                             XML.AppendChild(XML.CreateElement("VIDEO_LOG"))
                             ReleaseMemmory()
                         End If
