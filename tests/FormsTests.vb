@@ -105,6 +105,9 @@ Public Class FormsTests
             oMain.btFull.PerformClick()
             UI.Pump(400)
             Assert.True(CBool(Field(oMain, "bFull")))
+            ' The size kept is the normal window's, not the maximized one.
+            Dim normal As Size = CType(Field(oMain, "oOriginalSize"), Size)
+            Assert.Equal(normal.Width & " " & normal.Height, Saved("MainWidth", "MainHeight"))
             Assert.Equal(FormBorderStyle.None, oMain.FormBorderStyle)
             Assert.Equal(FormWindowState.Maximized, oMain.WindowState)
             Assert.False(oMain.btFull.Visible)

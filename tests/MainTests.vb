@@ -49,7 +49,7 @@ Public Class MainTests
                    Raise(oMain.lvTemas, "OnItemMouseHover", New ListViewItemMouseHoverEventArgs(oMain.lvTemas.Items(1)))
                    Assert.Equal("Datos de los videos", oMain.ToolTip2.GetToolTip(oMain.lvTemas))
 
-                   SelectSession(oMain, "Tarde")
+                   SelectSession(oMain, "Tarde") ' its first topic has no NOMBRE: no item
                    Assert.Equal(View.LargeIcon, oMain.lvTemas.View)
                    Assert.Equal({"Foto de la tarde", "Video de la tarde"}, Texts(oMain.lvTemas))
                    Assert.Equal("i20", oMain.lvTemas.Items(0).ImageKey)
@@ -95,12 +95,15 @@ Public Class MainTests
                    Assert.Equal({"Video"}, Texts(oMain.lvMedia))
                    Choose(oMain.lvTemas, "Videos")
                    Assert.Equal({"Con fina", "Bucle", "Sin fina", "Falta", "Fotograf"}, Texts(oMain.lvMedia))
+                   ' The thumbnail of Fotografia is in the list once, however often the topic is chosen.
+                   Dim thumbnails As Integer = oMain.lvMedia.LargeImageList.Images.Count
                    Assert.Equal(0, oMain.lvMedia.SelectedItems.Count)
                    Assert.False(myPlayer.Playing)
 
                    SetKey("AutLoad", "True")
                    Choose(oMain.lvTemas, "Audio")
                    Choose(oMain.lvTemas, "Videos")
+                   Assert.Equal(thumbnails, oMain.lvMedia.LargeImageList.Images.Count)
                    Assert.True(oMain.lvMedia.Items(0).Selected)
                    Assert.Equal("Cargado: Con final (a.mp4)", oMain.lblMediaName.Text)
                    oMain.btPlay.PerformClick()

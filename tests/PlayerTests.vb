@@ -119,6 +119,16 @@ Public Class PlayerTests
                    oMain.btStop.PerformClick()
                    Assert.StartsWith("Tiene un video en proceso.", UI.LastMessage)
                    Assert.True(myPlayer.Playing)
+                   Assert.Equal("Proyectando: Sin final (a.mp4)", oMain.lblMediaName.Text)
+                   Assert.True(oMain.lvMedia.Items(SinFinal).Selected)
+
+                   ' Paused, another item chosen with Ctrl (its preview closed), then Play: that item plays from its INICIO.
+                   oMain.btPause.PerformClick()
+                   UI.Answer(Function(f) TypeOf f Is lorveTo.Preview, Sub(f) f.Close())
+                   Hold("ctrl", Function() My.Computer.Keyboard.CtrlKeyDown, Sub() oMain.lvMedia.Items(ConFinal).Selected = True)
+                   oMain.btPlay.PerformClick()
+                   Assert.Equal("Proyectando: Con final (a.mp4)", oMain.lblMediaName.Text)
+                   Assert.InRange(myPlayer.Position.FromStart.TotalSeconds, 1, 1.5)
                    UI.AnswerMessage("Yes", "Sí")
                    oMain.btStop.PerformClick()
                    Assert.False(myPlayer.Playing)
