@@ -45,7 +45,7 @@ Partial Public Class Main
 
 #Region "Procedimiento de carga"
 
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Main_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         CargaTotal()
     End Sub
 
@@ -212,7 +212,7 @@ Partial Public Class Main
                 ' Other files are ignored without a message.
                 If ValidaXML(OpenFileDialog2.FileName) Then
                     SetKey("Program", GetRelativePath(OpenFileDialog2.FileName))
-                    Form1_Load(Nothing, Nothing)
+                    Main_Load(Nothing, Nothing)
                 End If
             End If
         Catch ex As Exception

@@ -461,7 +461,7 @@ Partial Public Class Main
 
 #End Region
 
-#Region "Solumen"
+#Region "Volumen"
 
     Private Sub mnuVol0_Click(sender As Object, e As EventArgs) Handles mnuVol0.Click
         SetVideoVolume(0)
@@ -717,8 +717,8 @@ Partial Public Class Main
             ' Attaches to every nested control. The handler is removed first, so running it again
             ' on the same tree still leaves one handler and each key acts once.
             For Each Ctrl As Control In CtrlControl.Controls
-                RemoveHandler Ctrl.KeyPress, AddressOf LocalKeyPressEventArgs
-                AddHandler Ctrl.KeyPress, AddressOf LocalKeyPressEventArgs
+                RemoveHandler Ctrl.KeyPress, AddressOf Ctrl_KeyPress
+                AddHandler Ctrl.KeyPress, AddressOf Ctrl_KeyPress
                 SetKeyDown(Ctrl)
             Next
         Catch ex As Exception
@@ -726,7 +726,7 @@ Partial Public Class Main
         End Try
     End Sub
 
-    Private Sub LocalKeyPressEventArgs(sender As Object, e As KeyPressEventArgs)
+    Private Sub Ctrl_KeyPress(sender As Object, e As KeyPressEventArgs)
         KeyControl(e.KeyChar)
     End Sub
 
@@ -830,7 +830,7 @@ Partial Public Class Main
         End Try
     End Sub
 
-    Private Sub paOuputLevel_Paint(sender As Object, e As PaintEventArgs) Handles paLOuputLevel.Paint
+    Private Sub paLOuputLevel_Paint(sender As Object, e As PaintEventArgs) Handles paLOuputLevel.Paint
         Try
             ' The bar grows from the right edge leftward.
             e.Graphics.FillRectangle(levelBrush, paLOuputLevel.Width - leftLevel, 0, leftLevel, paLOuputLevel.ClientRectangle.Height)

@@ -158,7 +158,7 @@ EndLoad:
             theMant.WindowState = FormWindowState.Minimized
             theMant.Show()
             theMant.CrearProgramaArchivos()
-            Form1_Load(Nothing, Nothing)
+            Main_Load(Nothing, Nothing)
             ' This assumes the reloaded tree has a first root with at least one child. If not, the
             ' error is swallowed.
             tvSessions.SelectedNode = tvSessions.Nodes(0).Nodes(0)

@@ -115,7 +115,7 @@ Partial Public Class Main
     ''' SizeChanged fires on every resize, so the restore work is limited to an actual WindowState
     ''' change. Leaving Maximized for Normal undoes the full-screen layout.
     ''' </summary>
-    Private Sub Form1_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
+    Private Sub Main_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
         If Me.WindowState <> Me.LastWindowState Then
             ' Store the new state before doing anything else. The Me.Size change below raises
             ' SizeChanged again, and because the states then match, that nested call skips this

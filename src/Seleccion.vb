@@ -67,7 +67,7 @@ Public Class Seleccion
     Dim nIndex As Integer = -1
 #End Region
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Seleccion_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Initialise most member data
         nfont = New Font("Microsoft Sans Serif", 10, FontStyle.Bold)
         tfont = New Font("Microsoft Sans Serif", 10, FontStyle.Regular)
@@ -186,7 +186,7 @@ Public Class Seleccion
 
     End Sub
 
-    Private Sub frmSeleccion_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.SizeChanged
+    Private Sub Seleccion_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.SizeChanged
         ' As we are using a variable-height listbox the values for the drawing bounds change when the listbox is resized
         ' The solution is to disable ownerdraw, then re-enable it.
         ' This fires the MeasureItem event
