@@ -275,7 +275,6 @@ Partial Public Class Main
 
     Private Sub btPlay_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btPlay.Click
 
-        Dim bError As Boolean = True
         Dim sMode As String
         Dim bIsVideo As Boolean
 
@@ -304,13 +303,11 @@ Partial Public Class Main
                 Me.lblMediaName.Text = "No existe el archivo: " & Path.GetFileName(xmlMedia.GetAttribute("RUTA"))
                 Me.SetStatus(Me.lblMediaName.Text)
                 Me.lblMediaName.ForeColor = Color.Orange
-                bError = False
                 WriteLog("GetFullPath", New System.Exception("No existe el archivo: " & GetFullPath(xmlMedia.GetAttribute("RUTA"))))
                 Exit Sub
             End If
 
             Me.lblMediaName.ForeColor = Color.White
-            bError = True
 
             'Verificamos la coherencia visual
             'Se tienen que liberar todos los controles para evitar perdidas de recursos
@@ -715,7 +712,7 @@ Partial Public Class Main
                 ShowTreeViewItem(tvSessions.Nodes(0), xmlSesion.GetAttribute("ID"))
                 'Antes de cargar un tema, verificamos si tiene temas
                 If TieneHijosTemas(xmlSesion) Then
-                    CargaTemas(CType(tvSessions.SelectedNode.Tag, Xml.XmlElement))
+                    CargaTemas(xmlSesion)
                 End If
             Else
                 lblSesion.Text = tvSessions.SelectedNode.Text

@@ -58,7 +58,7 @@ Partial Public Class Main
                         End If
                     End If
                     ' Videos and missing images get the image at index 0.
-                    lView.ImageIndex = "0"
+                    lView.ImageIndex = 0
                 End If
             Next
 
@@ -99,7 +99,6 @@ Partial Public Class Main
     Private Sub ShowTreeViewItem(Node As TreeNode, Id As String)
         Dim xmlChild As Xml.XmlElement
         Try
-            xmlChild = Node.Tag
             For Each NodeH As TreeNode In Node.Nodes
                 xmlChild = NodeH.Tag
                 If Not xmlChild Is Nothing Then
@@ -153,7 +152,6 @@ Partial Public Class Main
             If lvTemas.SelectedItems.Count = 0 Then Exit Sub
 
             Dim xmlData As Xml.XmlElement = lvTemas.SelectedItems(0).Tag
-            Dim bIsVideo As Boolean = False
 
             SetColorTheme(lvTemas.SelectedItems(0))
 
@@ -648,7 +646,6 @@ Partial Public Class Main
     End Sub
 
     Private Function ShowExtended() As FormWindowState
-        Dim bYaExiste As Boolean = False
         Try
 
             Dim ExtendedScreen As Screen = Screen.AllScreens(0)
@@ -658,7 +655,6 @@ Partial Public Class Main
                 If Scr.Primary Then
                 Else
                     bSecundario = True
-                    bYaExiste = True
                     'SE ENCONTRO UN MONITOR SECUNDARIO
                     Exit For
                 End If

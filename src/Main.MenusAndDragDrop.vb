@@ -4,8 +4,6 @@ Imports System.Xml
 Partial Public Class Main
     Inherits System.Windows.Forms.Form
 
-    'Required by the Windows Form Designer
-
     Private Sub paROuputLevel_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles paROuputLevel.Paint
         Try
             ' The bar spans rightLevel pixels from the left edge at full panel height.
@@ -134,7 +132,7 @@ EndLoad:
     Private Sub SetViewThemes(ByVal oView As View)
         Try
             If oView = View.LargeIcon Then
-                If Not CInt(lvTemas.View) = View.LargeIcon Then
+                If Not lvTemas.View = View.LargeIcon Then
                     lvTemas.LargeImageList = ImageList3
                     lvTemas.View = View.LargeIcon
                     lvMedia.Refresh()

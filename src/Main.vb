@@ -1,5 +1,4 @@
 Imports PVS.MediaPlayer
-Imports tsa.Controls
 Imports System.Xml
 <Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class Main

@@ -89,14 +89,11 @@ Public Class Seleccion
         Dim g As Graphics = e.Graphics
         ' The number shown on a card is one-based.
         Dim nTitle As Integer = e.Index + 1
-        Dim Id As String = ListData.Rows(e.Index)("Id").ToString
-        Dim Title As String = ListData.Rows(e.Index)("Caption").ToString
         Dim Text As String = ListData.Rows(e.Index)("Text").ToString
 
         ' Determine the Size for the Item Index Text
         Dim indexSize As SizeF = g.MeasureString(nTitle.ToString + ".", nfont)
 
-        Dim nSizeTitle As SizeF = g.MeasureString(Title, nfont)
         ' Determine Bounds for the Text Segment
         Dim textRectangle As New Rectangle(CInt(leftMargines + indexSize.Width + 8), CInt(topMargines + indexSize.Height + distance), CInt(ListBox1.ClientSize.Width - leftMargines - indexSize.Width - 8), e.ItemHeight)
 
@@ -105,12 +102,6 @@ Public Class Seleccion
 
         ' Measures at the text column's width so the height includes wrapped lines.
         Dim sizeText As SizeF = g.MeasureString(Text, tfont, textRectangle.Width, drawFormat)
-        ' Determine the Size for the Item
-        Dim listBoxwidth As Integer = e.ItemWidth
-        If sizeText.Width < leftMargines + indexSize.Width + 8 + nSizeTitle.Width Then
-            listBoxwidth = CInt(leftMargines + indexSize.Width + 8 + nSizeTitle.Width + 4)
-        End If
-
         ' For an index text 16 high and description text 30 high: 10 + 16 + 12 + 30 + 8 + 8 = 84
         ' pixels.
         e.ItemHeight = CInt(topMargines + indexSize.Height + distance + sizeText.Height + 8 + 8)
@@ -120,7 +111,6 @@ Public Class Seleccion
     Private Sub listBox1_DrawItem(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles ListBox1.DrawItem
 
         Dim nTitle As Integer = e.Index + 1
-        Dim Id As String = ListData.Rows(e.Index)("Id").ToString
         Dim Title As String = ListData.Rows(e.Index)("Caption").ToString
         Dim Text As String = ListData.Rows(e.Index)("Text").ToString
 
@@ -158,9 +148,6 @@ Public Class Seleccion
             ' Draw Item title
             .DrawString(Title, nfont, Brushes.SteelBlue, _
                 e.Bounds.X + leftMargines + indexSize.Width + 8, e.Bounds.Y + topMargines)
-
-            ' Determine the Size for the Item Text
-            Dim nSizeTitle As SizeF = .MeasureString(Text, nfont)
 
             ' Determine Bounds for the Text Segment
             Dim textRectangle As New Rectangle(e.Bounds.X + leftMargines + CInt(indexSize.Width) + 8, _

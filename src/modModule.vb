@@ -73,7 +73,7 @@ Module modModule
             ' error returns Nothing. Key is pasted into the XPath unescaped, so it must not
             ' contain a single quote.
             Dim xItem As Xml.XmlElement = xmlConfig.DocumentElement.SelectSingleNode("*[@key='" + Key + "']")
-            If xItem IsNot Nothing Then Return CType(xItem, Xml.XmlElement).GetAttribute("value")
+            If xItem IsNot Nothing Then Return xItem.GetAttribute("value")
         Catch ex As Exception
 
         End Try
@@ -200,7 +200,7 @@ Module modModule
                 xInicio = "00:00:00"
             End If
 
-            Dim xtmp() As String = xInicio.Split(CType(":", Char))
+            Dim xtmp() As String = xInicio.Split(":"c)
             Return New TimeSpan(CType(xtmp(0), Integer), CType(xtmp(1), Integer), CType(xtmp(2), Integer))
 
         Catch ex As Exception
@@ -224,7 +224,7 @@ Module modModule
             ' A missing FINAL or a zero end, including "00:00", means open-ended, and 6 hours
             ' stands in as the end.
             If xfinal = "00:00:00" Then xfinal = "06:00:00"
-            Dim xtmp() As String = xfinal.Split(CType(":", Char))
+            Dim xtmp() As String = xfinal.Split(":"c)
             Return New TimeSpan(CType(xtmp(0), Integer), CType(xtmp(1), Integer), CType(xtmp(2), Integer))
 
         Catch ex As Exception
