@@ -27,7 +27,7 @@ Public Class Maintenance
                 xmlDoc = Nothing
             End Try
             If xmlDoc Is Nothing OrElse xmlDoc.DocumentElement.Name <> "PROGRAMA" Then
-                MessageBox.Show("El texto no es un programa válido: debe ser XML bien formado con raíz PROGRAMA.", "Mantenimiento", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                MessageBox.Show(Me, "El texto no es un programa válido: debe ser XML bien formado con raíz PROGRAMA.", "Mantenimiento", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Sub
             End If
             xmlDoc.Save(sArchivo)
@@ -38,7 +38,7 @@ Public Class Maintenance
             Close()
         Catch ex As Exception
             WriteLog("btGuardar_Click", ex)
-            MessageBox.Show("No se pudo guardar el programa: " & ex.Message, "Mantenimiento", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            MessageBox.Show(Me, "No se pudo guardar el programa: " & ex.Message, "Mantenimiento", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
     End Sub
 
